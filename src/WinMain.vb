@@ -30,7 +30,7 @@ Module WinMain
         MYUSER.ShowViewPort()
 
         ' Starte Animation : Sichtbarkeit aufruf 
-        MYUSER.MYFASTVGAANIMATION.Aktiviere(MYUSER.GetPictureBox.Width.ToString(), MYUSER.GetPictureBox.Height.ToString())
+        MYUSER.MYFASTVGAANIMATION.Aktiviere(MYUSER.GetPictureBox.Width, MYUSER.GetPictureBox.Height)
         MYUSER.SetAppTitel(" Jour User APP-Titel !!! ")
 
         ' Synchronisation loop       
